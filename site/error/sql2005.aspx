@@ -1,4 +1,4 @@
-<%@ Page Language="vb" Inherits="error_sql2005" CodeFile="sql2005.aspx.vb"  AutoEventWireup="false" %>
+<%@ Page Language="vb" Inherits="error_sql2005"  AutoEventWireup="false" %>
 <%@ Register tagprefix="telerik" Namespace="Telerik.Web.UI" Assembly="Telerik.Web.UI" %>
 
 <!DOCTYPE html>

@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="viewgooglebarcode.aspx.vb" Inherits="help_viewgooglebarcode" ViewStateEncryptionMode="Always" %>
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="help_viewgooglebarcode" ViewStateEncryptionMode="Always" %>
 
 <%@ Import Namespace="System.Globalization" %>
 

@@ -1,4 +1,4 @@
-<%@  Page  Language="VB" AutoEventWireup="false" CodeFile="configurebrowser.aspx.vb" Inherits="remotesessionlauncher_configurebrowser" EnableSessionState="False" EnableViewState="True" ViewStateEncryptionMode="Always" ValidateRequest="True" %>
+<%@  Page  Language="VB" AutoEventWireup="false" Inherits="remotesessionlauncher_configurebrowser" EnableSessionState="False" EnableViewState="True" ViewStateEncryptionMode="Always" ValidateRequest="True" %>
 <%@ Register Assembly="Telerik.Web.UI" Namespace="Telerik.Web.UI" TagPrefix="telerik" %>
 
 <!DOCTYPE html>

@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="temppincodead.aspx.vb" Inherits="logins_temppincodead" ViewStateEncryptionMode="Always" ValidateRequest="false" %>
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="logins_temppincodead" ViewStateEncryptionMode="Always" ValidateRequest="false" %>
 
 
 <!DOCTYPE html>
