@@ -38,8 +38,9 @@ test)
     build; db
     mono "$ROOT/site/bin/Host.exe" "$PORT" "$ROOT/site" > "$ROOT/tests/bin/site.log" 2>&1 &
     trap "kill $!" EXIT
+    cd "$ROOT/tests/bin"
     SITE_URL="http://127.0.0.1:$PORT" mono "$HOME/.nuget/packages/nunit.consolerunner/3.22.0/tools/nunit3-console.exe" \
-        "$ROOT/tests/bin/Tests.dll" --noresult --noheader
+        Tests.dll --noresult --noheader --inprocess
     ;;
 *) echo "usage: $0 build|db|start|test"; exit 2 ;;
 esac

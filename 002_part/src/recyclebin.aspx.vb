@@ -151,4 +151,51 @@ Partial Public Class passwords_shared_recyclebin
         MyBase.New()
     End Sub
 
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Not Page.IsPostBack Then
+            Passwordstate.Common.QuerySessionStatus(Page.Request.Url.AbsolutePath)
+
+            litHead.Text = Environment.NewLine & Passwordstate.Common.ReturnCSSStyling()
+
+            If Passwordstate.SecurityAdmin.QueryIfSecurityAdminRole("PS Passwords Recycle Bin") = False Then
+                Response.Redirect("/error/nonsecurityadmin.aspx", True)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The deleted passwords of the list named by the PasswordListID query string value.
+    ''' </summary>
+    Protected Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.Web.UI.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
+        RadGrid1.DataSource = Passwordstate.Database.QueryTable("SELECT passwordid AS ""PasswordID"", title AS ""Title"", username AS ""UserName"", description AS ""Description"", " &
+                                                                "accounttype AS ""AccountType"", url AS ""URL"", expirydate AS ""ExpiryDate"" FROM passwords " &
+                                                                "WHERE passwordlistid = @p0 AND recyclebin = TRUE ORDER BY title", CInt(Request.QueryString("PasswordListID")))
+    End Sub
+
+    Protected Sub ReturnPasswordsButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReturnPasswordsButton.Click
+        Dim PasswordListID As Integer = CInt(Request.QueryString("PasswordListID"))
+
+        If RadGrid1.MasterTableView.GetSelectedItems().Length = 0 Then
+            RadAjaxManager1.Alert("Please select one or more passwords to return to the Password List.")
+            Exit Sub
+        End If
+
+        For Each dataItem As GridDataItem In RadGrid1.MasterTableView.GetSelectedItems()
+            Dim ReturnedPasswordID As Integer = CInt(dataItem.OwnerTableView.DataKeyValues(dataItem.ItemIndex).Item("PasswordID"))
+            Passwordstate.Database.Execute("UPDATE passwords SET recyclebin = FALSE WHERE passwordid = @p0 AND passwordlistid = @p1", ReturnedPasswordID, PasswordListID)
+            Passwordstate.Audit.AddAuditing("Password Returned from Recycle Bin", "Password returned from the Recycle Bin to its Password List.", PasswordListID, ReturnedPasswordID)
+        Next
+
+        RadGrid1.Rebind()
+    End Sub
+
+    Protected Sub EmptyRecycleBinButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EmptyRecycleBinButton.Click
+        Dim PasswordListID As Integer = CInt(Request.QueryString("PasswordListID"))
+
+        Dim NumDeleted As Integer = Passwordstate.Database.Execute("DELETE FROM passwords WHERE passwordlistid = @p0 AND recyclebin = TRUE", PasswordListID)
+        Passwordstate.Audit.AddAuditing("Recycle Bin Emptied", NumDeleted & " password(s) permanently deleted from the Recycle Bin.", PasswordListID, 0)
+
+        RadGrid1.Rebind()
+    End Sub
+
 End Class

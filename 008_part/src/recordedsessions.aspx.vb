@@ -188,4 +188,22 @@ Partial Class admin_remotesessions_recordedsessions
         Response.Redirect("default.aspx")
     End Sub
 
+    ''' <summary>
+    ''' Puts each row's recording ID into the values of its menu items, which RadMenu1_ItemClick
+    ''' reads back.
+    ''' </summary>
+    Protected Sub RadGrid1_ItemDataBound(ByVal sender As Object, ByVal e As Telerik.Web.UI.GridItemEventArgs) Handles RadGrid1.ItemDataBound
+        If TypeOf e.Item Is GridDataItem Then
+            Dim RadMenu1 As RadMenu = DirectCast(e.Item.FindControl("RadMenu1"), RadMenu)
+            Dim RecordingID As String = e.Item.OwnerTableView.DataKeyValues(e.Item.ItemIndex).Item("SessionRecordingID").ToString()
+
+            RadMenu1.FindItemByText("Mark Recording as Complete").Value = RecordingID
+            RadMenu1.FindItemByText("Delete").Value = RecordingID
+        End If
+    End Sub
+
+End Class
+
+' Public, so that the page class compiled from the markup can inherit it.
+Partial Public Class admin_remotesessions_recordedsessions
 End Class
