@@ -30,11 +30,13 @@ Public Class PagesATests
     <Test>
     Public Sub WrongPinFailsAndIsAudited()
         Dim sql = "SELECT count(*) FROM auditing WHERE activitytype = 'Login Attempt Failed' AND description LIKE '%''Temporary Pin Code''%''user1''%'"
-        Dim before = CLng(WebSession.Scalar(sql))
+        Dim alerts = "SELECT count(*) FROM failedloginalerts WHERE userid = 'user1'"
+        Dim before = CLng(WebSession.Scalar(sql)), alertsBefore = CLng(WebSession.Scalar(alerts))
         Dim b = SignIn("user1", "Passw0rd!", "000000")
         Assert.AreEqual(200, b.Status)
         StringAssert.Contains("Login failed", b.Body)
         Assert.AreEqual(before + 1, CLng(WebSession.Scalar(sql)))
+        Assert.AreEqual(alertsBefore + 1, CLng(WebSession.Scalar(alerts)))
     End Sub
 
     <Test>
@@ -102,6 +104,16 @@ Public Class PagesATests
         b.Get("/error/sql2005.aspx")
         Assert.AreEqual(200, b.Status)
         StringAssert.Contains("""Segoe UI""", b.Body)
+    End Sub
+
+    <Test>
+    Public Sub UnknownSamlUserIsAudited()
+        Dim sql = "SELECT count(*) FROM auditing WHERE activitytype = 'Login Attempt Failed' AND description LIKE '%''SAML Authentication''%'"
+        Dim before = CLng(WebSession.Scalar(sql))
+        Dim b As New WebSession
+        b.Get("/error/samlusernotfound.aspx")
+        Assert.AreEqual(200, b.Status)
+        Assert.AreEqual(before + 1, CLng(WebSession.Scalar(sql)))
     End Sub
 
 End Class

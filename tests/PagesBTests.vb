@@ -128,4 +128,12 @@ Public Class PagesBTests
         StringAssert.DoesNotContain("Password Reset Portal licenses are in use", b.Body)
     End Sub
 
+    <Test> Public Sub GridLayoutChoiceIsSaved()
+        Dim b = WebSession.SignedIn()
+        b.Get("/admin/remotesessions/recordedsessions.aspx")
+        b.PostBack("GridActionsComboBox", New Dictionary(Of String, String) From {{"GridActionsComboBox", "50"}})
+        StringAssert.Contains("Grid Settings Successfully Saved.", b.Body)
+        Assert.AreEqual(50, WebSession.Scalar("SELECT pagesize FROM gridsettings WHERE userid = 'admin' AND gridname = 'recordedsessions'"))
+    End Sub
+
 End Class
