@@ -129,10 +129,13 @@ Partial Class admin_remotesessions_recordedsessions
             End Select
         Catch ex As Exception
 
-            ' Only exceptions whose message mentions a file in use produce an alert; any other
-            ' exception is caught and no message is shown.
+            ' A file in use gets its own alert; any other exception goes to the debug table and is
+            ' shown to the user with its message.
             If ex.Message.ToString.ToLower.Contains("used by another process") Then
                 RadAjaxManager1.Alert("It appears the recorded session cannot be deleted off the file system, as the file is in use - possibly another user is viewing the session. If this problem persists, you may need to restart the Passwordstate-Gateway Windows Service.")
+            Else
+                AddDebugInfoData("General Error", "Error Code = " & ex.Message.ToString & ", StackTrace = " & ex.StackTrace.ToString, "Error")
+                RadAjaxManager1.Alert("The Remote Session Recording could not be updated: " & ex.Message.ToString)
             End If
 
         End Try

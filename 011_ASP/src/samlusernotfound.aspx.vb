@@ -34,7 +34,7 @@ Partial Public Class error_samlusernotfound
 
             Dim hostIP As String = Common.GetIPAddress()
             Audit.AddAuditing("Login Attempt Failed", "Failed 'SAML Authentication' login attempt for UserID 'UnknownUserID' and NameID '" & HttpContext.Current.Session("ReturnedSAMLNameID") & "' from the IP Address '" & hostIP & "'.", 0, 0)
-            Authenticate.SendFailedLoginAttemptAlert(Session("UnknownUserID"), "SAML Authentication")
+            Authenticate.SendFailedLoginAttemptAlert(Session("UserID"), "SAML Authentication")
 
         End If
 
