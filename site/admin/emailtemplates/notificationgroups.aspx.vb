@@ -72,20 +72,17 @@ Partial Class admin_emailtemplates_notificationgroups
 
         ' Puts the prompt text back so the same action can be picked again.
         GridActionsComboBox.SelectedValue = "Grid Layout Actions..."
-        Dim jsString As String = "displayPopupMessage('Grid Settings Successfully Saved.');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", jsString.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "displayPopupMessage('Grid Settings Successfully Saved.');", True)
 
     End Sub
 
 
     Protected Sub RadMenu1_ItemClick(ByVal sender As Object, ByVal e As Telerik.Web.UI.RadMenuEventArgs)
 
-        Dim MenuItems As String = e.Item.Value.ToString()
         ' ItemDataBound stores only the group ID, so element 0 holds the whole value.
-        Dim ValuePairs() = MenuItems.Split("¿")
+        Dim ValuePairs() = e.Item.Value.Split("¿")
 
-        Dim Text As String = e.Item.Text
-        Select Case Text
+        Select Case e.Item.Text
 
             Case "View Notifications"
                 Response.Redirect("viewnotifications.aspx?EmailNotificationGroupID=" & ValuePairs(0))
@@ -109,17 +106,12 @@ Partial Class admin_emailtemplates_notificationgroups
 
             Dim RadMenu1 As RadMenu = DirectCast(e.Item.FindControl("RadMenu1"), RadMenu)
 
-            Dim FolderID As String
-            Dim dataItem As GridDataItem = DirectCast(e.Item, GridDataItem)
             ' Reads the group ID from the grid's data keys at this row's index.
-            FolderID = dataItem.OwnerTableView.DataKeyValues(e.Item.ItemIndex).Item("EmailNotificationGroupID").ToString()
+            Dim EmailNotificationGroupID As String = e.Item.OwnerTableView.DataKeyValues(e.Item.ItemIndex).Item("EmailNotificationGroupID").ToString()
 
-            Dim PasswordID As String
-            PasswordID = FolderID
-
-            RadMenu1.FindItemByText("View Notifications").Value = PasswordID
-            RadMenu1.FindItemByText("View Permissions").Value = PasswordID
-            RadMenu1.FindItemByText("Delete").Value = PasswordID
+            RadMenu1.FindItemByText("View Notifications").Value = EmailNotificationGroupID
+            RadMenu1.FindItemByText("View Permissions").Value = EmailNotificationGroupID
+            RadMenu1.FindItemByText("Delete").Value = EmailNotificationGroupID
 
             If Session("PassiveNode") = True Then
                 ' On a passive node the row can still be viewed but not deleted, as in Page_Load.
@@ -153,8 +145,7 @@ Partial Class admin_emailtemplates_notificationgroups
             ' control is removed.
             If Label1.Text = "" Then
                 ' hide ExpandColumn
-                Dim ExpandColumnCell As TableCell = nestedViewItem.ParentItem("ExpandColumn")
-                ExpandColumnCell.Controls.Clear()
+                nestedViewItem.ParentItem("ExpandColumn").Controls.Clear()
             End If
 
         Next

@@ -87,9 +87,7 @@ Partial Class admin_remotesessions_recordedsessions
         ' Set Combobox Text
         GridActionsComboBox.SelectedValue = "Grid Layout Actions..."
 
-        Dim scriptString As New System.Text.StringBuilder
-        scriptString.Append("displayPopupMessage('Grid Settings Successfully Saved.');")
-        ScriptManager.RegisterStartupScript(DirectCast(Me, Page), Me.GetType(), "runJavaScript", scriptString.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "displayPopupMessage('Grid Settings Successfully Saved.');", True)
     End Sub
 
     ''' <summary>
@@ -98,28 +96,23 @@ Partial Class admin_remotesessions_recordedsessions
     ''' </summary>
     Protected Sub RadMenu1_ItemClick(ByVal sender As Object, ByVal e As Telerik.Web.UI.RadMenuEventArgs)
         Try
-            Dim menuValueArray As String() = e.Item.Value.ToString.Split("¿")   ' Using unicode character
-            Dim menuItemText As String = e.Item.Text
+            Dim menuValueArray As String() = e.Item.Value.Split("¿")   ' Using unicode character
 
-            Select Case menuItemText
+            Select Case e.Item.Text
                 Case "Mark Recording as Complete"
                     SessionRecording.MarkSessionRecordingComplete(menuValueArray(0))
                     ' Requerying and rebinding makes the grid show the recording's changed state.
                     QueryRecordedSessions()
                     RadGrid1.Rebind()
 
-                    Dim scriptString As New System.Text.StringBuilder
-                    scriptString.Append("displayPopupMessage('Remote Session Recording Successfully Updated');")
-                    ScriptManager.RegisterStartupScript(DirectCast(Me, Page), Me.GetType(), "OpenWindow", scriptString.ToString, True)
+                    ScriptManager.RegisterStartupScript(Me, Me.GetType(), "OpenWindow", "displayPopupMessage('Remote Session Recording Successfully Updated');", True)
 
                 Case "Delete"
                     If SessionRecording.DeleteSessionRecording(menuValueArray(0)) = True Then
                         QueryRecordedSessions()
                         RadGrid1.Rebind()
 
-                        Dim scriptString As New System.Text.StringBuilder
-                        scriptString.Append("displayPopupMessage('Remote Session Recording Successfully Deleted');")
-                        ScriptManager.RegisterStartupScript(DirectCast(Me, Page), Me.GetType(), "OpenWindow", scriptString.ToString, True)
+                        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "OpenWindow", "displayPopupMessage('Remote Session Recording Successfully Deleted');", True)
                     Else
                         QueryRecordedSessions()
                         RadGrid1.Rebind()
@@ -151,9 +144,7 @@ Partial Class admin_remotesessions_recordedsessions
             Dim itemIDArray As String() = e.CommandArgument.ToString.Split("¿")  ' Using unicode character
             Dim itemID As String = itemIDArray(0)
 
-            Dim scriptString As New System.Text.StringBuilder
-            scriptString.Append("PlaySessionRecording('" & itemID & "');")
-            ScriptManager.RegisterStartupScript(DirectCast(Me, Page), Me.GetType(), "OpenWindow", scriptString.ToString, True)
+            ScriptManager.RegisterStartupScript(Me, Me.GetType(), "OpenWindow", "PlaySessionRecording('" & itemID & "');", True)
         End If
     End Sub
 

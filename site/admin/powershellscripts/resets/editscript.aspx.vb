@@ -33,13 +33,10 @@ Partial Class admin_powershellscripts_resets_editscript
     End Sub
 
     Sub PopulateFields()
-        Dim strPassword As String = ""
-
-        Dim dt As New DataTable
-        dt = Script.QueryScripts(Request.QueryString("ScriptID"), False, False, False)
+        Dim dt As DataTable = Script.QueryScripts(Request.QueryString("ScriptID"), False, False, False)
 
         If dt.Rows.Count = 0 Then
-            HttpContext.Current.Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString
+            HttpContext.Current.Session("FunctionCall") = "Page = " & Page.Request.Url.AbsolutePath & ", Method = " & System.Reflection.MethodBase.GetCurrentMethod().Name
             ' Passing False lets the method carry on, so dt.Dispose below still runs.
             Response.Redirect("/error/recordnotfound.aspx", False)
         Else
@@ -117,7 +114,6 @@ Partial Class admin_powershellscripts_resets_editscript
 
         ' Runs in the browser once the postback returns, passing the confirmation text to
         ' CloseWindow.
-        Dim MyScript As String = "CloseWindow('Reset Script Successfully Saved');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType, "OpenWindow", MyScript.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType, "OpenWindow", "CloseWindow('Reset Script Successfully Saved');", True)
     End Sub
 End Class
