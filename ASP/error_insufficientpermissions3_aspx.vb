@@ -63,7 +63,7 @@ Namespace ASP
         End Property
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control2() As System.Web.UI.LiteralControl
+        Private Function __BuildControlDocumentStart() As System.Web.UI.LiteralControl
             ' Leading markup written before the server-side head. The doctype puts browsers into
             ' standards mode.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & vbCrLf & "<!DOCTYPE html>" & vbCrLf & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf)
@@ -115,7 +115,7 @@ Namespace ASP
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control3() As System.Web.UI.HtmlControls.HtmlLink
+        Private Function __BuildControlStylesheetLink() As System.Web.UI.HtmlControls.HtmlLink
             Dim ctrl As System.Web.UI.HtmlControls.HtmlLink = New System.Web.UI.HtmlControls.HtmlLink()
             ' The ~ prefix is resolved to the application root when the link renders, so the
             ' stylesheet path does not depend on this page sitting in the error folder.
@@ -129,7 +129,7 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control4() As System.Web.UI.HtmlControls.HtmlTitle
+        Private Function __BuildControlTitle() As System.Web.UI.HtmlControls.HtmlTitle
             ' An empty HtmlTitle still renders a title element. Because it sits inside a
             ' server-side head, Page.Title can fill it at run time.
             Dim ctrl As System.Web.UI.HtmlControls.HtmlTitle = New System.Web.UI.HtmlControls.HtmlTitle()
@@ -149,7 +149,7 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control5() As System.Web.UI.LiteralControl
+        Private Function __BuildControlScript() As System.Web.UI.LiteralControl
             ' pageLoad is the function the ASP.NET AJAX client runtime calls after the first load
             ' and after every partial postback, so the loading panel is hidden again after each
             ' AJAX update of MainPanel. The script expects a top window that exposes shell_frame
@@ -167,10 +167,9 @@ Namespace ASP
             ' The script literal becomes this code block's only child, so the script renders
             ' inside the head at this point.
             Me.RadCodeBlock1 = ctrl
-            CType(ctrl, System.Web.UI.Control).ID = "RadCodeBlock1"
-            Dim script As System.Web.UI.LiteralControl = Me.__BuildControl__control5()
-            Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(script)
+            ctrl.ID = "RadCodeBlock1"
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
+            parser.AddParsedSubObject(Me.__BuildControlScript())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 504, 439, False})
             Return ctrl
         End Function
@@ -182,36 +181,29 @@ Namespace ASP
             Dim ctrl As System.Web.UI.HtmlControls.HtmlHead = New System.Web.UI.HtmlControls.HtmlHead("head")
             Me.Head1 = ctrl
             ctrl.ID = "Head1"
-            Dim link As System.Web.UI.HtmlControls.HtmlLink = Me.__BuildControl__control3()
-            Dim title As System.Web.UI.HtmlControls.HtmlTitle
-            Dim headLiteral As System.Web.UI.WebControls.Literal
-            Dim codeBlock As Telerik.Web.UI.RadCodeBlock
-            Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
             ' Children are added, and later rendered, in this order: stylesheet link, title,
             ' litHead, then the script block. Any markup put into litHead therefore follows the
             ' stylesheet.
-            parser.AddParsedSubObject(link)
-            title = Me.__BuildControl__control4()
-            parser.AddParsedSubObject(title)
-            headLiteral = Me.__BuildControllitHead()
-            parser.AddParsedSubObject(headLiteral)
-            codeBlock = Me.__BuildControlRadCodeBlock1()
-            parser.AddParsedSubObject(codeBlock)
+            parser.AddParsedSubObject(Me.__BuildControlStylesheetLink())
+            parser.AddParsedSubObject(Me.__BuildControlTitle())
+            parser.AddParsedSubObject(Me.__BuildControllitHead())
+            parser.AddParsedSubObject(Me.__BuildControlRadCodeBlock1())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 319, 633, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control6() As System.Web.UI.LiteralControl
-            ' Opens the body. Everything that follows, up to the closing literal in control20,
-            ' lies inside the form.
+        Private Function __BuildControlBodyStart() As System.Web.UI.LiteralControl
+            ' Opens the body. Everything that follows, up to the closing literal in
+            ' __BuildControlDocumentEnd, lies inside the form.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "<body>" & vbCrLf & "    ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 952, 14, True})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control7() As System.Web.UI.LiteralControl
+        Private Function __BuildControlFormStart() As System.Web.UI.LiteralControl
             ' Whitespace before the script manager. Its only effect is on the layout of the HTML
             ' source.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "    ")
@@ -226,23 +218,25 @@ Namespace ASP
             ' emits the client runtime that calls pageLoad and that MainPanel uses for partial
             ' updates.
             Me.RadScriptManager1 = ctrl
-            CType(ctrl, System.Web.UI.Control).ID = "RadScriptManager1"
+            ctrl.ID = "RadScriptManager1"
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 1004, 92, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control8() As System.Web.UI.LiteralControl
-            ' Opens outerPageContainer. The literal from control19 closes it after MainPanel.
+        Private Function __BuildControlOuterContainerStart() As System.Web.UI.LiteralControl
+            ' Opens outerPageContainer. The literal from __BuildControlOuterContainerEnd closes it
+            ' after MainPanel.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(" " & vbCrLf & "    <div id=""outerPageContainer"" class=""outerPageContainer"">" & vbCrLf & "        ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 1096, 73, True})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control9() As System.Web.UI.LiteralControl
+        Private Function __BuildControlInnerContainerStart() As System.Web.UI.LiteralControl
             ' Opens innerPageContainer, paddingContainer and the title div. The title div is
-            ' closed by control10 after Image2, and the two outer divs are closed by control18.
+            ' closed by __BuildControlHeading after Image2, and the two outer divs are closed by
+            ' __BuildControlInnerContainerEnd.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "        <div id=""innerPageContainer"" class=""innerPageContainer"" style=""overflow: visible;"">" & vbCrLf & "            <div id=""paddingContainer"" class=""paddingContainer"">" & vbCrLf & "         <div class=""title"">")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 1269, 189, True})
             Return ctrl
@@ -263,9 +257,9 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control10() As System.Web.UI.LiteralControl
+        Private Function __BuildControlHeading() As System.Web.UI.LiteralControl
             ' Finishes the heading, draws a 200px rule and opens a one-cell table whose cell holds
-            ' every message block. Control18 closes the cell and the table.
+            ' every message block. __BuildControlInnerContainerEnd closes the cell and the table.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl("&nbsp;Insufficient Privileges</div> " & vbCrLf & "    <div class=""line"" style=""width: 200px;""></div>  " & vbCrLf & "        <br />" & vbCrLf & "        <table border=""0"" cellpadding=""0"" cellspacing=""0"">" & vbCrLf & "      <tr>" & vbCrLf & "        <td>" & vbCrLf & "            ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 1559, 206, True})
             Return ctrl
@@ -275,11 +269,11 @@ Namespace ASP
         Private Function __BuildControlRadCodeBlock2() As Telerik.Web.UI.RadCodeBlock
             Dim ctrl As Telerik.Web.UI.RadCodeBlock = New Telerik.Web.UI.RadCodeBlock()
             Me.RadCodeBlock2 = ctrl
-            CType(ctrl, System.Web.UI.Control).ID = "RadCodeBlock2"
+            ctrl.ID = "RadCodeBlock2"
             ' SetRenderMethodDelegate makes this block render by calling __RenderRadCodeBlock2
             ' instead of rendering child controls. That is how the session value reaches the
             ' output at render time.
-            CType(ctrl, System.Web.UI.Control).SetRenderMethodDelegate(New System.Web.UI.RenderMethod(AddressOf Me.__RenderRadCodeBlock2))
+            ctrl.SetRenderMethodDelegate(New System.Web.UI.RenderMethod(AddressOf Me.__RenderRadCodeBlock2))
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 1765, 268, False})
             Return ctrl
         End Function
@@ -304,14 +298,14 @@ Namespace ASP
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control11() As System.Web.UI.LiteralControl
+        Private Function __BuildControlSpacer1() As System.Web.UI.LiteralControl
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "            ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2033, 14, True})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control12() As System.Web.UI.LiteralControl
+        Private Function __BuildControlRequestAccessText() As System.Web.UI.LiteralControl
             ' Explanatory text above the Request Access link. Both are children of
             ' RequestListAccessDiv1, so they show or hide together.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "                If you require access to this Password List, or any individual records within the List, please click on the 'Request Access' button below. " & vbCrLf & "                " & vbCrLf & "                <br /><br />" & vbCrLf & "                ")
@@ -337,7 +331,7 @@ Namespace ASP
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control13() As System.Web.UI.LiteralControl
+        Private Function __BuildControlRequestAccessEnd() As System.Web.UI.LiteralControl
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "            ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2459, 14, True})
             Return ctrl
@@ -350,28 +344,23 @@ Namespace ASP
             Dim ctrl As System.Web.UI.HtmlControls.HtmlGenericControl = New System.Web.UI.HtmlControls.HtmlGenericControl("div")
             Me.RequestListAccessDiv1 = ctrl
             ctrl.ID = "RequestListAccessDiv1"
-            Dim introText As System.Web.UI.LiteralControl = Me.__BuildControl__control12()
-            Dim requestButton As System.Web.UI.WebControls.LinkButton
-            Dim trailingText As System.Web.UI.LiteralControl
-            Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(introText)
-            requestButton = Me.__BuildControlRequestAccessButton()
-            parser.AddParsedSubObject(requestButton)
-            trailingText = Me.__BuildControl__control13()
-            parser.AddParsedSubObject(trailingText)
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
+            parser.AddParsedSubObject(Me.__BuildControlRequestAccessText())
+            parser.AddParsedSubObject(Me.__BuildControlRequestAccessButton())
+            parser.AddParsedSubObject(Me.__BuildControlRequestAccessEnd())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2047, 432, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control14() As System.Web.UI.LiteralControl
+        Private Function __BuildControlSpacer2() As System.Web.UI.LiteralControl
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "                      " & vbCrLf & "             ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2479, 39, True})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control15() As System.Web.UI.LiteralControl
+        Private Function __BuildControlNoPasswordsText() As System.Web.UI.LiteralControl
             ' This image is plain HTML with a root-relative src, so the browser resolves it from
             ' the site root. By contrast, the server resolves Image2's ~ path to the application
             ' root.
@@ -389,22 +378,21 @@ Namespace ASP
             ' rendered at all, so this text stays out of the HTML unless Visible becomes True
             ' before rendering.
             ctrl.Visible = False
-            Dim messageText As System.Web.UI.LiteralControl = Me.__BuildControl__control15()
-            Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(messageText)
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
+            parser.AddParsedSubObject(Me.__BuildControlNoPasswordsText())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2518, 250, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control16() As System.Web.UI.LiteralControl
+        Private Function __BuildControlSpacer3() As System.Web.UI.LiteralControl
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & vbCrLf & "            ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2768, 16, True})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control17() As System.Web.UI.LiteralControl
+        Private Function __BuildControlNoMenuAccessText() As System.Web.UI.LiteralControl
             ' Message for accounts that may not use the request screen. It lives in
             ' RequestListAccessDiv2.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "                <br /><br />" & vbCrLf & "                As your account has not been given access to the main 'Request Access to Passwords' menu, you cannot request access here." & vbCrLf & "                <br /><br />" & vbCrLf & "                Please contact one of your Security Administrator(s) of Passwordstate and request access manually if required." & vbCrLf & "            ")
@@ -419,17 +407,17 @@ Namespace ASP
             ' Like RequestListAccessDiv1, this block renders by default. With every default left
             ' in place, both access messages show and the empty-list message does not.
             ctrl.ID = "RequestListAccessDiv2"
-            Dim messageText As System.Web.UI.LiteralControl = Me.__BuildControl__control17()
-            Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(messageText)
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
+            parser.AddParsedSubObject(Me.__BuildControlNoMenuAccessText())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 2784, 394, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control18() As System.Web.UI.LiteralControl
+        Private Function __BuildControlInnerContainerEnd() As System.Web.UI.LiteralControl
             ' Closes the message cell, adds two rows holding only non-breaking spaces, closes the
-            ' table, then closes paddingContainer and innerPageContainer, which control9 opened.
+            ' table, then closes paddingContainer and innerPageContainer, which
+            ' __BuildControlInnerContainerStart opened.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "           " & vbCrLf & "        </td>" & vbCrLf & "      </tr>" & vbCrLf & "      <tr>" & vbCrLf & "        <td>&nbsp;</td>" & vbCrLf & "      </tr>" & vbCrLf & "      <tr>" & vbCrLf & "        <td>&nbsp;</td>" & vbCrLf & "      </tr>" & vbCrLf & "    </table>" & vbCrLf & "       </div>" & vbCrLf & "            </div>" & vbCrLf & "    ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 3178, 196, True})
             Return ctrl
@@ -444,62 +432,37 @@ Namespace ASP
             Me.MainPanel = ctrl
             ' The skin is applied first, so the Width, Height and CssClass set below win over the
             ' theme.
-            CType(ctrl, System.Web.UI.Control).ApplyStyleSheetSkin(Me)
-            CType(ctrl, System.Web.UI.Control).ID = "MainPanel"
-            Dim containerStart As System.Web.UI.LiteralControl
-            Dim accessDiv2 As System.Web.UI.HtmlControls.HtmlGenericControl
-            Dim containerEnd As System.Web.UI.LiteralControl
-            Dim titleImage As System.Web.UI.WebControls.Image
-            Dim titleText As System.Web.UI.LiteralControl
-            Dim codeBlock As Telerik.Web.UI.RadCodeBlock
-            Dim spacer1 As System.Web.UI.LiteralControl
-            Dim accessDiv1 As System.Web.UI.HtmlControls.HtmlGenericControl
-            Dim spacer2 As System.Web.UI.LiteralControl
-            Dim noPasswords As System.Web.UI.HtmlControls.HtmlGenericControl
-            Dim spacer3 As System.Web.UI.LiteralControl
-            Dim parser As System.Web.UI.IParserAccessor
+            ctrl.ApplyStyleSheetSkin(Me)
+            ctrl.ID = "MainPanel"
             ' A width and height of 100% make the panel fill outerPageContainer. Each dimension
             ' gets its own Unit value of 100 percent.
-            Dim size As System.Web.UI.WebControls.Unit = New System.Web.UI.WebControls.Unit(100.0R, System.Web.UI.WebControls.UnitType.Percentage)
-            CType(ctrl, System.Web.UI.WebControls.WebControl).Width = size
-            size = New System.Web.UI.WebControls.Unit(100.0R, System.Web.UI.WebControls.UnitType.Percentage)
-            CType(ctrl, System.Web.UI.WebControls.WebControl).Height = size
-            CType(ctrl, System.Web.UI.WebControls.WebControl).CssClass = "mainPanel"
+            ctrl.Width = New System.Web.UI.WebControls.Unit(100.0R, System.Web.UI.WebControls.UnitType.Percentage)
+            ctrl.Height = New System.Web.UI.WebControls.Unit(100.0R, System.Web.UI.WebControls.UnitType.Percentage)
+            ctrl.CssClass = "mainPanel"
             ' Children are appended in render order: container markup, heading image and text, the
             ' list-name sentence, then RequestListAccessDiv1, NoPasswordsDiv and
             ' RequestListAccessDiv2 with whitespace literals between them, and finally the closing
             ' markup. Opening and closing tags sit in different literals, so the HTML only
             ' balances if this order is kept.
-            containerStart = Me.__BuildControl__control9()
-            parser = CType(ctrl, System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(containerStart)
-            titleImage = Me.__BuildControlImage2()
-            parser.AddParsedSubObject(titleImage)
-            titleText = Me.__BuildControl__control10()
-            parser.AddParsedSubObject(titleText)
-            codeBlock = Me.__BuildControlRadCodeBlock2()
-            parser.AddParsedSubObject(codeBlock)
-            spacer1 = Me.__BuildControl__control11()
-            parser.AddParsedSubObject(spacer1)
-            accessDiv1 = Me.__BuildControlRequestListAccessDiv1()
-            parser.AddParsedSubObject(accessDiv1)
-            spacer2 = Me.__BuildControl__control14()
-            parser.AddParsedSubObject(spacer2)
-            noPasswords = Me.__BuildControlNoPasswordsDiv()
-            parser.AddParsedSubObject(noPasswords)
-            spacer3 = Me.__BuildControl__control16()
-            parser.AddParsedSubObject(spacer3)
-            accessDiv2 = Me.__BuildControlRequestListAccessDiv2()
-            parser.AddParsedSubObject(accessDiv2)
-            containerEnd = Me.__BuildControl__control18()
-            parser.AddParsedSubObject(containerEnd)
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
+            parser.AddParsedSubObject(Me.__BuildControlInnerContainerStart())
+            parser.AddParsedSubObject(Me.__BuildControlImage2())
+            parser.AddParsedSubObject(Me.__BuildControlHeading())
+            parser.AddParsedSubObject(Me.__BuildControlRadCodeBlock2())
+            parser.AddParsedSubObject(Me.__BuildControlSpacer1())
+            parser.AddParsedSubObject(Me.__BuildControlRequestListAccessDiv1())
+            parser.AddParsedSubObject(Me.__BuildControlSpacer2())
+            parser.AddParsedSubObject(Me.__BuildControlNoPasswordsDiv())
+            parser.AddParsedSubObject(Me.__BuildControlSpacer3())
+            parser.AddParsedSubObject(Me.__BuildControlRequestListAccessDiv2())
+            parser.AddParsedSubObject(Me.__BuildControlInnerContainerEnd())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 1169, 2228, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control19() As System.Web.UI.LiteralControl
-            ' Closes outerPageContainer, which control8 opened.
+        Private Function __BuildControlOuterContainerEnd() As System.Web.UI.LiteralControl
+            ' Closes outerPageContainer, which __BuildControlOuterContainerStart opened.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "    </div>" & vbCrLf & "    ")
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 3397, 18, True})
             Return ctrl
@@ -512,31 +475,22 @@ Namespace ASP
             ' RequestAccessButton, must be inside it.
             Me.form1 = ctrl
             ctrl.ID = "form1"
-            Dim leadingText As System.Web.UI.LiteralControl = Me.__BuildControl__control7()
-            Dim scriptManager As Telerik.Web.UI.RadScriptManager
-            Dim outerStart As System.Web.UI.LiteralControl
-            Dim panel As Telerik.Web.UI.RadAjaxPanel
-            Dim outerEnd As System.Web.UI.LiteralControl
-            Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(leadingText)
+            Dim parser As System.Web.UI.IParserAccessor = ctrl
+            parser.AddParsedSubObject(Me.__BuildControlFormStart())
             ' The script manager is added before MainPanel, which satisfies the order the Telerik
             ' AJAX controls require.
-            scriptManager = Me.__BuildControlRadScriptManager1()
-            parser.AddParsedSubObject(scriptManager)
-            outerStart = Me.__BuildControl__control8()
-            parser.AddParsedSubObject(outerStart)
-            panel = Me.__BuildControlMainPanel()
-            parser.AddParsedSubObject(panel)
-            outerEnd = Me.__BuildControl__control19()
-            parser.AddParsedSubObject(outerEnd)
+            parser.AddParsedSubObject(Me.__BuildControlRadScriptManager1())
+            parser.AddParsedSubObject(Me.__BuildControlOuterContainerStart())
+            parser.AddParsedSubObject(Me.__BuildControlMainPanel())
+            parser.AddParsedSubObject(Me.__BuildControlOuterContainerEnd())
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 966, 2456, False})
             Return ctrl
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
-        Private Function __BuildControl__control20() As System.Web.UI.LiteralControl
-            ' Closes the body and html elements. Together with control2 and control6, it frames
-            ' the head and form that __BuildControlTree adds.
+        Private Function __BuildControlDocumentEnd() As System.Web.UI.LiteralControl
+            ' Closes the body and html elements. Together with __BuildControlDocumentStart and
+            ' __BuildControlBodyStart, it frames the head and form that __BuildControlTree adds.
             Dim ctrl As System.Web.UI.LiteralControl = New System.Web.UI.LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf)
             Me.__PageInspector_SetTraceData(New Object() {ctrl, Nothing, 3422, 20, True})
             Return ctrl
@@ -550,23 +504,14 @@ Namespace ASP
             ' Runs before any control is built, so culture-dependent work during construction sees
             ' the request's culture.
             Me.InitializeCulture()
-            Dim docStart As System.Web.UI.LiteralControl = Me.__BuildControl__control2()
-            Dim head As System.Web.UI.HtmlControls.HtmlHead
-            Dim bodyStart As System.Web.UI.LiteralControl
-            Dim form As System.Web.UI.HtmlControls.HtmlForm
-            Dim docEnd As System.Web.UI.LiteralControl
-            Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+            Dim parser As System.Web.UI.IParserAccessor = __ctrl
             ' The page receives five top-level children in this order: the doctype and html
             ' opening, the head, the body opening, the form, and the closing tags.
-            parser.AddParsedSubObject(docStart)
-            head = Me.__BuildControlHead1()
-            parser.AddParsedSubObject(head)
-            bodyStart = Me.__BuildControl__control6()
-            parser.AddParsedSubObject(bodyStart)
-            form = Me.__BuildControlform1()
-            parser.AddParsedSubObject(form)
-            docEnd = Me.__BuildControl__control20()
-            parser.AddParsedSubObject(docEnd)
+            parser.AddParsedSubObject(Me.__BuildControlDocumentStart())
+            parser.AddParsedSubObject(Me.__BuildControlHead1())
+            parser.AddParsedSubObject(Me.__BuildControlBodyStart())
+            parser.AddParsedSubObject(Me.__BuildControlform1())
+            parser.AddParsedSubObject(Me.__BuildControlDocumentEnd())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
